@@ -26,7 +26,7 @@ Public Class frmMain
 
 
         ' The watcher is set up here but left off; capture turns it on.
-        FileSystemWatcher1.Path = "C:\Msdevstd\work\"
+        FileSystemWatcher1.Path = "work"
         FileSystemWatcher1.Filter = "notify.txt"
         FileSystemWatcher1.EnableRaisingEvents = False
         FileSystemWatcher1.NotifyFilter = System.IO.NotifyFilters.LastWrite

@@ -68,9 +68,9 @@ Module values
         org_back_color = frmMain.btnComSwitch.BackColor
         active_button_color = Color.YellowGreen
         'set file name char*
-        left_src_fname = "C:\Msdevstd\work\h11c_left.bmp"
-        right_src_fname = "C:\Msdevstd\work\h11c_right.bmp"
-        req_fname = "C:\Msdevstd\work\req_file.dat"
+        left_src_fname = "work/h11c_left.bmp"
+        right_src_fname = "work/h11c_right.bmp"
+        req_fname = "work/req_file.dat"
         neuron_fname = "_neuron.dat"
         ' The bound of 1024 covers all 1025 slots.
         For i = 0 To 1024
