@@ -97,7 +97,7 @@ Public Class CM_util1
                 PrintLine(1, cat)
                 s = "カテゴリー情報,"
                 Print(1, s)
-                PrintLine(1, values.cat_comment(cat))
+                PrintLine(1, values.cat_comment(cat And &H7FFF))
             End If
         Loop Until cat = 0
         CM_IO.read_NSR(nsr)
@@ -163,8 +163,8 @@ Public Class CM_util1
             s = LineInput(1)
             stringList = s.Split(","c)
             If stringList(0) = "カテゴリー情報" Then
-                values.cat_comment(cat) = stringList(1)
-                frmMain.cmbCatList.Items.Add(Str(cat) & "," & stringList(1))
+                values.cat_comment(cat And &H7FFF) = stringList(1)
+                frmMain.cmbCatList.Items.Add(Str(cat And &H7FFF) & "," & stringList(1))
             End If
             CM_IO.write_NCR(regi)
             For i = 0 To 255
