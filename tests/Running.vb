@@ -31,14 +31,51 @@ Public Class Running
     ''' <summary>Runs the steps on the form's thread, on a board that knows nothing, RBF and L1.</summary>
     Public Shared Sub Run(ByVal steps As Action(Of frmMain))
         If form Is Nothing Then Start()
-        form.Invoke(Sub()
-                        form.RadioButton1.Checked = True
-                        form.btnChangeMode.PerformClick()
-                        form.RadioButton4.Checked = True
-                        form.btnChangeNorm.PerformClick()
-                        form.btnForget.PerformClick()
-                        steps(form)
-                    End Sub)
+        Proceed(Sub()
+                     form.RadioButton1.Checked = True
+                     form.btnChangeMode.PerformClick()
+                     form.RadioButton4.Checked = True
+                     form.btnChangeNorm.PerformClick()
+                     form.btnForget.PerformClick()
+                     steps(form)
+                 End Sub)
+    End Sub
+
+    ''' <summary>Runs more steps on the form's thread, as it stands.</summary>
+    Public Shared Sub Proceed(ByVal steps As Action(Of frmMain))
+        form.Invoke(steps, form)
+    End Sub
+
+    ''' <summary>Lets the form's timers and watcher run until the condition holds, for 20 seconds at most.</summary>
+    Public Shared Sub WaitFor(ByVal condition As Func(Of frmMain, Boolean))
+        Dim limit As Date = Now.AddSeconds(20)
+        Do Until CBool(form.Invoke(condition, form)) Or Now > limit
+            Thread.Sleep(100)
+        Loop
+    End Sub
+
+    ''' <summary>Runs steps that open a file dialog, and answers it with the file, or cancels it if Nothing.</summary>
+    Public Shared Sub Answer(ByVal steps As Action(Of frmMain), ByVal file As String)
+        Dim clicked As IAsyncResult = form.BeginInvoke(steps, form)
+        Dim dialog As Form = Nothing
+        Do While dialog Is Nothing
+            Thread.Sleep(100)
+            dialog = form.Invoke(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f IsNot form))
+        Loop
+        dialog.Invoke(Sub()
+                          Dim controls As New List(Of Control)
+                          Dim i As Integer
+                          controls.Add(dialog)
+                          Do While i < controls.Count
+                              controls.AddRange(controls(i).Controls.Cast(Of Control)())
+                              i = i + 1
+                          Loop
+                          If file IsNot Nothing Then
+                              controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                          End If
+                          controls.OfType(Of Button)().First(Function(b) b.Text = If(file Is Nothing, "Cancel", "Open")).PerformClick()
+                      End Sub)
+        form.EndInvoke(clicked)
     End Sub
 
     ''' <summary>A picture of the picture box's size: dark, with a bright square of the given size.</summary>
