@@ -113,10 +113,7 @@ Public Class Jobs
     Public Sub RoiUpdateWithRecognitionShowsTheCommentOrUnknown()
         Running.Picture(50, 40, 16).Save("work/h11c_right.bmp", Imaging.ImageFormat.Bmp)
         Running.Run(Sub(form)
-                        Running.Aim(Running.Picture(50, 40, 16), 42, 32)
-                        form.txtCatNum.Text = "4"
-                        form.txtCatComment.Text = "seen"
-                        form.btnLearn.PerformClick()
+                        Running.Teach(Running.Picture(50, 40, 16), 42, 32, 4, "seen")
                         form.radioROI1.Checked = True
                         form.chkRecog.Checked = True
                         form.btnChageROI.PerformClick()
@@ -137,10 +134,7 @@ Public Class Jobs
     <Fact>
     Public Sub LearnThenRecogniseOnceGivesTheCategoryAndComment()
         Running.Run(Sub(form)
-                        Running.Aim(Running.Picture(110, 110, 12), 100, 100)
-                        form.txtCatNum.Text = "3"
-                        form.txtCatComment.Text = "square"
-                        form.btnLearn.PerformClick()
+                        Running.Teach(Running.Picture(110, 110, 12), 100, 100, 3, "square")
                         Assert.Equal("1", form.txtNeuUsed.Text)
                         Assert.Equal("2", form.txtMINIF.Text)
                         Assert.Equal("16384", form.txtMAXIF.Text)
@@ -155,10 +149,7 @@ Public Class Jobs
     <Fact>
     Public Sub ForgetLeavesNothingToRecognise()
         Running.Run(Sub(form)
-                        Running.Aim(Running.Picture(110, 110, 12), 100, 100)
-                        form.txtCatNum.Text = "3"
-                        form.txtCatComment.Text = "square"
-                        form.btnLearn.PerformClick()
+                        Running.Teach(Running.Picture(110, 110, 12), 100, 100, 3, "square")
                         form.TextBox1.Text = "before"
                         form.btnForget.PerformClick()
                         Assert.Equal("", form.TextBox1.Text)
@@ -200,10 +191,7 @@ Public Class Jobs
     <Fact>
     Public Sub TrackingMovesTheRoiTowardTheShapeInANewFrame()
         Running.Run(Sub(form)
-                        Running.Aim(Running.Picture(100, 100, 16), 92, 92)
-                        form.txtCatNum.Text = "1"
-                        form.txtCatComment.Text = "target"
-                        form.btnLearn.PerformClick()
+                        Running.Teach(Running.Picture(100, 100, 16), 92, 92, 1, "target")
                         form.radioROI1.Checked = True
                         form.cmbCatList.Text = "1"
                         form.chkTracking.Checked = True
@@ -230,14 +218,8 @@ Public Class Jobs
     Public Sub SaveForgetRestoreBringsBothCategoriesBack()
         Dim file As String = Nothing
         Running.Run(Sub(form)
-                        Running.Aim(Running.Picture(110, 110, 12), 100, 100)
-                        form.txtCatNum.Text = "1"
-                        form.txtCatComment.Text = "alpha"
-                        form.btnLearn.PerformClick()
-                        Running.Aim(Running.Picture(0, 0, 300), 100, 100)
-                        form.txtCatNum.Text = "2"
-                        form.txtCatComment.Text = "beta"
-                        form.btnLearn.PerformClick()
+                        Running.Teach(Running.Picture(110, 110, 12), 100, 100, 1, "alpha")
+                        Running.Teach(Running.Picture(0, 0, 300), 100, 100, 2, "beta")
                         values.ROI_width = 64
                         values.ROI_height = 64
                         form.btnSave.PerformClick()
@@ -264,8 +246,7 @@ Public Class Jobs
     <Fact>
     Public Sub KnnAnswersAVectorThatRbfDoesNot()
         Running.Run(Sub(form)
-                        Running.Aim(Running.Picture(0, 0, 0), 100, 100)
-                        form.btnLearn.PerformClick()
+                        Running.Teach(Running.Picture(0, 0, 0), 100, 100, 1, "dark")
                         Running.Aim(Running.Picture(0, 0, 300), 100, 100)
                         form.btnRecognize.PerformClick()
                         Assert.Contains("認識できませんでした", form.TextBox1.Text)
@@ -279,8 +260,7 @@ Public Class Jobs
     <Fact>
     Public Sub LSupAndL1GiveDifferentDistances()
         Running.Run(Sub(form)
-                        Running.Aim(Running.Picture(0, 0, 0), 100, 100)
-                        form.btnLearn.PerformClick()
+                        Running.Teach(Running.Picture(0, 0, 0), 100, 100, 1, "dark")
                         ' A 4x4 white square fills four 2x2 cells of the 32x32 ROI.
                         Running.Aim(Running.Picture(104, 104, 4), 100, 100)
                         form.btnRecognize.PerformClick()

@@ -4,24 +4,15 @@ Public Class Rules
     <Fact>
     Public Sub UncertainRecognitionListsEveryFiringNeuronNearestFirst()
         Running.Run(Sub(form)
-                        Dim log As String = ""
-                        Dim results(1024) As String
-                        Dim count, identified, uncertain As Integer
-                        Running.Aim(Running.Picture(0, 0, 0), 100, 100)
-                        form.txtCatNum.Text = "1"
-                        form.txtCatComment.Text = "dark"
-                        form.btnLearn.PerformClick()
+                        Dim uncertain, identified As Integer
+                        Running.Teach(Running.Picture(0, 0, 0), 100, 100, 1, "dark")
                         ' Four white cells: the dark neuron shrinks to 924 and the new one gets 924.
-                        Running.Aim(Running.Picture(104, 104, 4), 100, 100)
-                        form.txtCatNum.Text = "2"
-                        form.txtCatComment.Text = "dot"
-                        form.btnLearn.PerformClick()
+                        Running.Teach(Running.Picture(104, 104, 4), 100, 100, 2, "dot")
                         ' Two of the four cells dark again: 462 from each, so both fire.
                         values.vector(2 * 16 + 2) = 24
                         values.vector(2 * 16 + 3) = 24
-                        CM_util1.RecognizeVector(values.vector, values.vector_num, log, results, count, identified, uncertain)
-                        Assert.Equal({1, 0, 2}, {uncertain, identified, count})
-                        Assert.Equal({"462,1", "462,2"}, results.Take(2))
+                        Assert.Equal({"462,1", "462,2"}, Running.Recognise(uncertain, identified))
+                        Assert.Equal({1, 0}, {uncertain, identified})
                         form.btnRecognize.PerformClick()
                         Assert.EndsWith("Category = 2" & vbCrLf & "----------------------" & vbCrLf & "dark", form.TextBox1.Text)
                     End Sub)
@@ -31,29 +22,20 @@ Public Class Rules
     Public Sub DegeneratedNeuronIsReadWithoutBit15AndSavedAndRestored()
         Dim file As String = Nothing
         Running.Run(Sub(form)
-                        Dim log As String = ""
-                        Dim results(1024) As String
-                        Dim count, identified, uncertain As Integer
-                        Running.Aim(Running.Picture(110, 110, 12), 100, 100)
-                        form.txtCatNum.Text = "1"
-                        form.txtCatComment.Text = "first"
-                        form.btnLearn.PerformClick()
+                        Running.Teach(Running.Picture(110, 110, 12), 100, 100, 1, "first")
                         ' The same vector under another category shrinks the first neuron to MINIF.
-                        form.txtCatNum.Text = "2"
-                        form.txtCatComment.Text = "second"
-                        form.btnLearn.PerformClick()
-                        CM_util1.RecognizeVector(values.vector, values.vector_num, log, results, count, identified, uncertain)
-                        Assert.Equal({"0,1", "0,2"}, results.Take(2))
+                        Running.Teach(Running.Picture(110, 110, 12), 100, 100, 2, "second")
+                        Assert.Equal({"0,1", "0,2"}, Running.Recognise())
                         form.btnSave.PerformClick()
                         file = Path.GetFullPath(form.TextBox1.Text)
                     End Sub)
         Assert.Contains("cat, 32769 ", IO.File.ReadAllLines(file))
         Running.Answer(Sub(form) form.btnLoad.PerformClick(), file)
         Running.Proceed(Sub(form)
-                            Dim cat As Integer
+                            Dim count As Integer
                             Assert.Contains(" 1,first", form.cmbCatList.Items.Cast(Of String)())
-                            CM_IO.read_NCOUNT(cat)
-                            Assert.Equal(2, cat)
+                            CM_IO.read_NCOUNT(count)
+                            Assert.Equal(2, count)
                             form.btnRecognize.PerformClick()
                             Assert.EndsWith("first", form.TextBox1.Text)
                         End Sub)
@@ -62,15 +44,9 @@ Public Class Rules
     <Fact>
     Public Sub TheLastComponentEndsTheVector()
         Running.Run(Sub(form)
-                        Dim log As String = ""
-                        Dim results(1024) As String
-                        Dim count, identified, uncertain As Integer
-                        Running.Aim(Running.Picture(110, 110, 12), 100, 100)
-                        form.txtCatNum.Text = "1"
-                        form.btnLearn.PerformClick()
+                        Running.Teach(Running.Picture(110, 110, 12), 100, 100, 1, "")
                         values.vector(255) = values.vector(255) + 1
-                        CM_util1.RecognizeVector(values.vector, 256, log, results, count, identified, uncertain)
-                        Assert.Equal("1,1", results(0))
+                        Assert.Equal({"1,1"}, Running.Recognise())
                     End Sub)
     End Sub
 

@@ -98,4 +98,21 @@ Public Class Running
         values.ROI_magni = 2
         img1.ChangeROI(0)
     End Sub
+
+    ''' <summary>Aims at the picture and teaches the vector under the category and comment, as 学習 does.</summary>
+    Public Shared Sub Teach(ByVal picture As Image, ByVal x As Integer, ByVal y As Integer, ByVal category As Integer, ByVal comment As String)
+        Aim(picture, x, y)
+        form.txtCatNum.Text = CStr(category)
+        form.txtCatComment.Text = comment
+        form.btnLearn.PerformClick()
+    End Sub
+
+    ''' <summary>Recognises the current vector as the program does and gives its "distance,category" results.</summary>
+    Public Shared Function Recognise(Optional ByRef uncertain As Integer = 0, Optional ByRef identified As Integer = 0) As String()
+        Dim log As String = ""
+        Dim results(1024) As String
+        Dim count As Integer
+        CM_util1.RecognizeVector(values.vector, values.vector_num, log, results, count, identified, uncertain)
+        Return results.Take(count).ToArray()
+    End Function
 End Class
