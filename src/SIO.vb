@@ -11,12 +11,14 @@ Public Class SIO
         ' Only the character code is sent; the robot must echo it back.
         d(0) = Asc(command)
         frmMain.SerialPort1.Write(d, 0, 1)
+        Dim limit As Date = Now.AddMilliseconds(frmMain.SerialPort1.ReadTimeout)
         Try
-            ' This ends only when a byte arrives, and DoEvents keeps the form responding
-            ' meanwhile.
+            ' This ends when a byte arrives or the read timeout has passed, and DoEvents keeps the
+            ' form responding meanwhile.
             Do
                 Application.DoEvents()
-            Loop Until frmMain.SerialPort1.BytesToRead >= 1
+            Loop Until frmMain.SerialPort1.BytesToRead >= 1 Or Now > limit
+            If frmMain.SerialPort1.BytesToRead < 1 Then Throw New TimeoutException()
             frmMain.SerialPort1.Read(r, 0, 1)
 
         Catch e As TimeoutException
@@ -40,10 +42,12 @@ Public Class SIO
     End Sub
     Public Shared Sub read_char(ByRef data As Integer)
         Dim r(64) As Byte
+        Dim limit As Date = Now.AddMilliseconds(frmMain.SerialPort1.ReadTimeout)
         Try
             Do
                 Application.DoEvents()
-            Loop Until frmMain.SerialPort1.BytesToRead >= 1
+            Loop Until frmMain.SerialPort1.BytesToRead >= 1 Or Now > limit
+            If frmMain.SerialPort1.BytesToRead < 1 Then Throw New TimeoutException()
             frmMain.SerialPort1.Read(r, 0, 1)
             data = r(0)
 
@@ -69,10 +73,12 @@ Public Class SIO
     End Sub
     Public Shared Sub read_int(ByRef data As Integer)
         Dim r(64) As Byte
+        Dim limit As Date = Now.AddMilliseconds(frmMain.SerialPort1.ReadTimeout)
         Try
             Do
                 Application.DoEvents()
-            Loop Until frmMain.SerialPort1.BytesToRead >= 2
+            Loop Until frmMain.SerialPort1.BytesToRead >= 2 Or Now > limit
+            If frmMain.SerialPort1.BytesToRead < 2 Then Throw New TimeoutException()
             frmMain.SerialPort1.Read(r, 0, 2)
             ' The high byte comes first, so 3 and 232 give 1000.
             data = r(0) * 256 + r(1)

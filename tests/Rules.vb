@@ -42,6 +42,35 @@ Public Class Rules
     End Sub
 
     <Fact>
+    Public Sub ABoardThatAnswersShortOrNotAtAllTimesOut()
+        Dim line As String = Path.GetFullPath("short")
+        ' It echoes the first command and gives one byte of a read's two, then says nothing.
+        Dim board As Process = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & line &
+            " ""SYSTEM:head -c 1 >/dev/null; printf a; head -c 2 >/dev/null; printf x; sleep 30""") With {.UseShellExecute = False})
+        Dim count As Integer = 7
+        Try
+            Do Until File.Exists(line)
+                Threading.Thread.Sleep(100)
+            Loop
+            Running.Run(Sub(form)
+                            form.btnComSwitch.PerformClick()
+                            form.txtComID.Text = line
+                            form.btnComSwitch.PerformClick()
+                        End Sub)
+            Assert.Equal(0, Running.Messages(Sub(form) CM_IO.read_NCOUNT(count)))
+            Assert.Equal(1, Running.Messages(Sub(form) CM_IO.read_NCOUNT(count)))
+            Assert.Equal(7, count)
+        Finally
+            board.Kill()
+            Running.Proceed(Sub(form)
+                                form.btnComSwitch.PerformClick()
+                                form.txtComID.Text = Environment.GetEnvironmentVariable("CM_PORT")
+                                form.btnComSwitch.PerformClick()
+                            End Sub)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheLastComponentEndsTheVector()
         Running.Run(Sub(form)
                         Running.Teach(Running.Picture(110, 110, 12), 100, 100, 1, "")

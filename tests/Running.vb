@@ -60,7 +60,7 @@ Public Class Running
         Dim dialog As Form = Nothing
         Do While dialog Is Nothing
             Thread.Sleep(100)
-            dialog = form.Invoke(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f IsNot form))
+            dialog = Shown()
         Loop
         dialog.Invoke(Sub()
                           Dim controls As New List(Of Control)
@@ -77,6 +77,29 @@ Public Class Running
                       End Sub)
         form.EndInvoke(clicked)
     End Sub
+
+    ''' <summary>The window that the form shows over itself, or Nothing.</summary>
+    Private Shared Function Shown() As Form
+        Return form.Invoke(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f IsNot form))
+    End Function
+
+    ''' <summary>Runs the steps, closes each message that they show and gives their count; fails when the steps go on for 10 seconds.</summary>
+    Public Shared Function Messages(ByVal steps As Action(Of frmMain)) As Integer
+        Dim clicked As IAsyncResult = form.BeginInvoke(steps, form)
+        Dim limit As Date = Now.AddSeconds(10)
+        Dim closed As New List(Of Form)
+        Do Until clicked.IsCompleted
+            Assert.True(Now < limit, "The steps did not end.")
+            Dim dialog As Form = Shown()
+            If dialog IsNot Nothing AndAlso Not closed.Contains(dialog) Then
+                closed.Add(dialog)
+                dialog.Invoke(Sub() dialog.Close())
+            End If
+            Thread.Sleep(100)
+        Loop
+        form.EndInvoke(clicked)
+        Return closed.Count
+    End Function
 
     ''' <summary>A picture of the picture box's size: dark, with a bright square of the given size.</summary>
     Public Shared Function Picture(ByVal x As Integer, ByVal y As Integer, ByVal size As Integer) As Bitmap
