@@ -20,6 +20,21 @@ Public Class img1
         ' box.
         bitmap_img = New System.Drawing.Bitmap(frmMain.PictureBox1.Image)
         g = frmMain.PictureBox1.CreateGraphics
+        ' Keeps the ROI inside the picture box with one pixel spare, before it is drawn and read.
+        ' For example, a width of 320 and an ROI of 16 gives ROI_X at most 303, and a negative
+        ' ROI_X becomes 0.
+        If (ROI_X + ROI_width > frmMain.PictureBox1.Width) Then
+            ROI_X = frmMain.PictureBox1.Width - ROI_width - 1
+        End If
+        If (ROI_Y + ROI_height > frmMain.PictureBox1.Height) Then
+            ROI_Y = frmMain.PictureBox1.Height - ROI_height - 1
+        End If
+        If ROI_X < 0 Then
+            ROI_X = 0
+        End If
+        If ROI_Y < 0 Then
+            ROI_Y = 0
+        End If
         move_x = ROI_X
         move_y = ROI_Y
         frmMain.PictureBox1.Refresh()
@@ -32,16 +47,10 @@ Public Class img1
             g.DrawRectangle(red_res_pen, move_x, move_y, ROI_width, ROI_height)
         End If
         g.Dispose()
+        blue_pen.Dispose()
+        red_res_pen.Dispose()
         cr_width = 4
         cr_height = 4
-        ' Keeps the ROI inside the picture box with one pixel spare. For example, a width of 320
-        ' and an ROI of 16 gives ROI_X at most 303.
-        If (ROI_X + ROI_width > frmMain.PictureBox1.Width) Then
-            ROI_X = frmMain.PictureBox1.Width - ROI_width - 1
-        End If
-        If (ROI_Y + ROI_height > frmMain.PictureBox1.Height) Then
-            ROI_Y = frmMain.PictureBox1.Height - ROI_height - 1
-        End If
 
         g = frmMain.PictureBox2.CreateGraphics
         j = 0
@@ -67,13 +76,16 @@ Public Class img1
                 vector(jj) = bk_col
                 jj = jj + 1
                 ' Each feature is drawn as a 4x4 cell, so 8 features per row give a 32-pixel row.
-                g.FillRectangle(New SolidBrush(ColorTranslator.FromOle(RGB(bk_col, bk_col, bk_col))), ii, j, cr_width, cr_height)
+                Using brush As New SolidBrush(ColorTranslator.FromOle(RGB(bk_col, bk_col, bk_col)))
+                    g.FillRectangle(brush, ii, j, cr_width, cr_height)
+                End Using
                 ii = ii + cr_width
             Next move_x
             j = j + cr_height
         Next move_y
         vector_num = jj
         g.Dispose()
+        bitmap_img.Dispose()
     End Sub
 
 End Class
