@@ -159,8 +159,11 @@ Public Class frmMain
         ' starts the request timer.
         If FileSystemWatcher1.EnableRaisingEvents = False Then
             fs = New FileStream(right_src_fname, FileMode.Open, FileAccess.Read)
-            img = Image.FromStream(fs)
-            fs.Close()
+            Try
+                img = Image.FromStream(fs)
+            Finally
+                fs.Close()
+            End Try
 
             PictureBox1.Image = img
             FileSystemWatcher1.EnableRaisingEvents = True
@@ -219,9 +222,21 @@ Public Class frmMain
         Dim category_num As Integer, category_best_num As Integer
         Dim dist_num As Integer
 
-        fs = New FileStream(right_src_fname, FileMode.Open, FileAccess.Read)
-        img = Image.FromStream(fs)
-        fs.Close()
+        ' A frame that cannot be opened or read is skipped, and the next change is awaited.
+        Try
+            fs = New FileStream(right_src_fname, FileMode.Open, FileAccess.Read)
+            Try
+                img = Image.FromStream(fs)
+            Finally
+                fs.Close()
+            End Try
+        Catch ex As System.IO.IOException
+            FileSystemWatcher1.EnableRaisingEvents = True
+            Exit Sub
+        Catch ex2 As System.ArgumentException
+            FileSystemWatcher1.EnableRaisingEvents = True
+            Exit Sub
+        End Try
 
         PictureBox1.Image = img
 
@@ -302,7 +317,7 @@ Public Class frmMain
             Next jj
 
             ' The ROI moves to the best grid cell only when the chosen category was hit at least
-            ' once.
+            ' once; else it goes back to where it started.
             If recog_hit_count > 0 Then
                 '最適位置設定
                 ROI_X = ROI_X_start + top_x * dist_num
@@ -314,6 +329,8 @@ Public Class frmMain
                 'ROI再設定
                 ChangeROI(1)
             Else
+                ROI_X = ROI_X_start
+                ROI_Y = ROI_Y_start
                 TextBox1.Text = "不明"
             End If
         End If
@@ -330,8 +347,11 @@ Public Class frmMain
         ' elsewhere flips the toggle.
         If btnChageROI.BackColor = org_back_color Then
             fs = New FileStream(right_src_fname, FileMode.Open, FileAccess.Read)
-            img = Image.FromStream(fs)
-            fs.Close()
+            Try
+                img = Image.FromStream(fs)
+            Finally
+                fs.Close()
+            End Try
 
             PictureBox1.Image = img
             Timer1.Enabled = True
@@ -451,7 +471,10 @@ Public Class frmMain
             "dat files (*.dat)|*.dat|All files (*.*)|*.*"
         OpenFileDialog1.FilterIndex = 2
         OpenFileDialog1.RestoreDirectory = True
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then
+            btnLoad.BackColor = org_back_color
+            Exit Sub
+        End If
 
         fname = OpenFileDialog1.FileName
         TextBox1.Text = fname
@@ -494,8 +517,11 @@ Public Class frmMain
         TextBox1.Text = fname
 
         fs = New FileStream(fname, FileMode.Open, FileAccess.Read)
-        img = Image.FromStream(fs)
-        fs.Close()
+        Try
+            img = Image.FromStream(fs)
+        Finally
+            fs.Close()
+        End Try
 
         PictureBox1.Image = img
 

@@ -190,6 +190,12 @@ Public Class Jobs
 
     <Fact>
     Public Sub TrackingMovesTheRoiTowardTheShapeInANewFrame()
+        ' As the capture program does: one write, with no truncation, so that the watcher sees one change.
+        Dim notify = Sub()
+                         Using stream As New FileStream("work/notify.txt", FileMode.OpenOrCreate)
+                             stream.WriteByte(49)
+                         End Using
+                     End Sub
         Running.Run(Sub(form)
                         Running.Teach(Running.Picture(100, 100, 16), 92, 92, 1, "target")
                         form.radioROI1.Checked = True
@@ -202,11 +208,25 @@ Public Class Jobs
         Running.WaitFor(Function(form) IO.File.Exists("work/req_file.dat"))
         ' The capture program's part: the next frame, where the shape has moved 8 pixels right, then notify.txt.
         Running.Picture(108, 100, 16).Save("work/h11c_right.bmp", Imaging.ImageFormat.Bmp)
-        File.WriteAllText("work/notify.txt", "1")
+        notify()
         Running.WaitFor(Function(form) form.TextBox1.Text.StartsWith("min_X"))
         Running.Proceed(Sub(form)
                             Assert.Equal("min_X:1" & vbNewLine & "min_Y:0" & vbNewLine, form.TextBox1.Text)
                             Assert.Equal(100, CInt(values.ROI_X))
+                            Assert.Equal(92, CInt(values.ROI_Y))
+                            values.ROI_X = 0
+                            form.TextBox1.Text = ""
+                        End Sub)
+        ' A frame that cannot be read is skipped; then one without the shape, with the ROI at the left edge.
+        File.WriteAllText("work/h11c_right.bmp", "part")
+        notify()
+        Threading.Thread.Sleep(2000)
+        Running.Picture(0, 0, 300).Save("work/h11c_right.bmp", Imaging.ImageFormat.Bmp)
+        notify()
+        Running.WaitFor(Function(form) form.TextBox1.Text = "不明")
+        Running.Proceed(Sub(form)
+                            Assert.Equal("不明", form.TextBox1.Text)
+                            Assert.Equal(0, CInt(values.ROI_X))
                             Assert.Equal(92, CInt(values.ROI_Y))
                             form.brnCapture.PerformClick()
                             form.chkTracking.Checked = False
@@ -240,6 +260,12 @@ Public Class Jobs
                             Running.Aim(Running.Picture(0, 0, 300), 100, 100)
                             form.btnRecognize.PerformClick()
                             Assert.EndsWith("Category = 2" & vbCrLf & "----------------------" & vbCrLf & "beta", form.TextBox1.Text)
+                            form.TextBox1.Text = "kept"
+                        End Sub)
+        Running.Answer(Sub(form) form.btnLoad.PerformClick(), Nothing)
+        Running.Proceed(Sub(form)
+                            Assert.Equal("kept", form.TextBox1.Text)
+                            Assert.Equal(values.org_back_color, form.btnLoad.BackColor)
                         End Sub)
     End Sub
 
