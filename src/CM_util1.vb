@@ -114,69 +114,77 @@ Public Class CM_util1
         Dim nsr As Int32
 
         FileOpen(1, filename, OpenMode.Input)
-        ' Clears the chip first, so the file replaces what was learned.
-        CM_IO.write_forget()
-        CM_IO.read_NSR(nsr)
-        nsr = nsr Or &H10
-        CM_IO.write_NSR(nsr)
-        s = LineInput(1)
-        stringList = s.Split(","c)
-        ' The first two lines must be the height and width headers.
-        If stringList(0) = "ROI Height" Then
-            values.ROI_height = Val(stringList(1))
-        End If
-        s = LineInput(1)
-        stringList = s.Split(","c)
-        If stringList(0) = "ROI Width" Then
-            values.ROI_width = Val(stringList(1))
-        End If
-        Do Until EOF(1)
+        Try
+            ' Clears the chip first, so the file replaces what was learned.
+            CM_IO.write_forget()
+            CM_IO.read_NSR(nsr)
+            nsr = nsr Or &H10
+            CM_IO.write_NSR(nsr)
             s = LineInput(1)
             stringList = s.Split(","c)
-            ' A line with a different label is still consumed, and the variable keeps its earlier
-            ' value.
-            If stringList(0) = "context" Then
-                regi = Val(stringList(1))
+            ' The first two lines must be the height and width headers.
+            If stringList(0) = "ROI Height" Then
+                values.ROI_height = Val(stringList(1))
             End If
-            For i = 0 To 255
+            s = LineInput(1)
+            stringList = s.Split(","c)
+            If stringList(0) = "ROI Width" Then
+                values.ROI_width = Val(stringList(1))
+            End If
+            Do Until EOF(1)
                 s = LineInput(1)
                 stringList = s.Split(","c)
-                If stringList(0) = "component" Then
-                    component(i) = Val(stringList(1))
+                ' A line with a different label is still consumed, and the variable keeps its earlier
+                ' value.
+                If stringList(0) = "context" Then
+                    regi = Val(stringList(1))
                 End If
-            Next i
-            s = LineInput(1)
-            stringList = s.Split(","c)
-            If stringList(0) = "aif" Then
-                aif = Val(stringList(1))
+                For i = 0 To 255
+                    s = LineInput(1)
+                    stringList = s.Split(","c)
+                    If stringList(0) = "component" Then
+                        component(i) = Val(stringList(1))
+                    End If
+                Next i
+                s = LineInput(1)
+                stringList = s.Split(","c)
+                If stringList(0) = "aif" Then
+                    aif = Val(stringList(1))
+                End If
+                s = LineInput(1)
+                stringList = s.Split(","c)
+                If stringList(0) = "id" Then
+                    id = Val(stringList(1))
+                End If
+                s = LineInput(1)
+                stringList = s.Split(","c)
+                If stringList(0) = "cat" Then
+                    cat = Val(stringList(1))
+                End If
+                s = LineInput(1)
+                stringList = s.Split(","c)
+                If stringList(0) = "カテゴリー情報" Then
+                    values.cat_comment(cat And &H7FFF) = stringList(1)
+                    frmMain.cmbCatList.Items.Add(Str(cat And &H7FFF) & "," & stringList(1))
+                End If
+                CM_IO.write_NCR(regi)
+                For i = 0 To 255
+                    CM_IO.write_component(component(i))
+                Next i
+                CM_IO.write_AIF(aif)
+                CM_IO.write_CAT(cat)
+            Loop
+            ' A file without neurons adds no category to choose.
+            If frmMain.cmbCatList.Items.Count > 0 Then
+                frmMain.cmbCatList.Text = frmMain.cmbCatList.Items.Item(0)
             End If
-            s = LineInput(1)
-            stringList = s.Split(","c)
-            If stringList(0) = "id" Then
-                id = Val(stringList(1))
-            End If
-            s = LineInput(1)
-            stringList = s.Split(","c)
-            If stringList(0) = "cat" Then
-                cat = Val(stringList(1))
-            End If
-            s = LineInput(1)
-            stringList = s.Split(","c)
-            If stringList(0) = "カテゴリー情報" Then
-                values.cat_comment(cat And &H7FFF) = stringList(1)
-                frmMain.cmbCatList.Items.Add(Str(cat And &H7FFF) & "," & stringList(1))
-            End If
-            CM_IO.write_NCR(regi)
-            For i = 0 To 255
-                CM_IO.write_component(component(i))
-            Next i
-            CM_IO.write_AIF(aif)
-            CM_IO.write_CAT(cat)
-        Loop
-        frmMain.cmbCatList.Text = frmMain.cmbCatList.Items.Item(0)
-        CM_IO.read_NSR(nsr)
-        nsr = nsr And &HEF
-        CM_IO.write_NSR(nsr)
-        FileClose(1)
+        Finally
+            ' The file is closed and the chip leaves restore mode even when a line or the serial line
+            ' fails.
+            FileClose(1)
+            CM_IO.read_NSR(nsr)
+            nsr = nsr And &HEF
+            CM_IO.write_NSR(nsr)
+        End Try
     End Sub
 End Class

@@ -266,7 +266,14 @@ Public Class Jobs
         Running.Proceed(Sub(form)
                             Assert.Equal("kept", form.TextBox1.Text)
                             Assert.Equal(values.org_back_color, form.btnLoad.BackColor)
+                            ' A board that knows nothing, saved, and restored into a fresh category list.
+                            form.btnForget.PerformClick()
+                            form.btnSave.PerformClick()
+                            file = Path.GetFullPath(form.TextBox1.Text)
+                            form.cmbCatList.Items.Clear()
                         End Sub)
+        Running.Answer(Sub(form) form.btnLoad.PerformClick(), file)
+        Running.Proceed(Sub(form) Assert.Empty(form.cmbCatList.Items))
     End Sub
 
     <Fact>
