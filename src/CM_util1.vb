@@ -134,8 +134,8 @@ Public Class CM_util1
             Do Until EOF(1)
                 s = LineInput(1)
                 stringList = s.Split(","c)
-                ' A line with a different label is still consumed, and the variable keeps its earlier
-                ' value.
+                ' A line with a different label is still consumed, and the variable keeps its
+                ' earlier value.
                 If stringList(0) = "context" Then
                     regi = Val(stringList(1))
                 End If
@@ -179,8 +179,8 @@ Public Class CM_util1
                 frmMain.cmbCatList.Text = frmMain.cmbCatList.Items.Item(0)
             End If
         Finally
-            ' The file is closed and the chip leaves restore mode even when a line or the serial line
-            ' fails.
+            ' The file is closed and the chip leaves restore mode even when a line or the serial
+            ' line fails.
             FileClose(1)
             CM_IO.read_NSR(nsr)
             nsr = nsr And &HEF
