@@ -46,7 +46,7 @@ Public Class Rules
         Dim line As String = Path.GetFullPath("short")
         ' It echoes the first command and gives one byte of a read's two, then says nothing.
         Dim board As Process = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & line &
-            " ""SYSTEM:head -c 1 >/dev/null; printf a; head -c 2 >/dev/null; printf x; sleep 30""") With {.UseShellExecute = False})
+            " ""SYSTEM:head -c 1 >/dev/null; printf a; head -c 2 >/dev/null; printf x; sleep 10""") With {.UseShellExecute = False})
         Dim count As Integer = 7
         Try
             Do Until File.Exists(line)
