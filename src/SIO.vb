@@ -1,8 +1,6 @@
 Public Class SIO
 
     Public Shared Sub stop_moving()
-        Dim d(64) As Byte
-
         write_command("0")
     End Sub
     'send chr to robot and receive back same chr from robot

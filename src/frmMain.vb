@@ -35,7 +35,6 @@ Public Class frmMain
     End Sub
 
     Private Sub btnComSwitch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnComSwitch.Click
-        Dim rec_dt(64) As Byte
 
         If SerialPort1.IsOpen = False Then
             Try
@@ -75,7 +74,6 @@ Public Class frmMain
         Dim category As String = ""
         Dim cog_count As Integer
         Dim cog_vector(1024) As String
-        Dim imin As Integer
         Dim imax As Integer
         Dim inum As Integer
         Dim cog_item(16) As String
@@ -129,7 +127,7 @@ Public Class frmMain
 
     Private Sub btnForget_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnForget.Click
         Dim ans1 As MsgBoxResult
-        Dim rec_dt(64) As Byte, ii As Integer
+        Dim ii As Integer
 
         If SerialPort1.IsOpen = False Then
             ans1 = MsgBox("先に「接続」して下さい", MsgBoxStyle.OkOnly)
@@ -177,11 +175,6 @@ Public Class frmMain
     End Sub
 
     Private Sub timReqFile_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles timReqFile.Tick
-        Dim cols As Integer, rows As Integer
-        Dim idx As Integer, trial_num As Integer, ii As Integer, jj As Integer
-        Dim positive_sw As Boolean
-        Dim current_input_value As Byte
-        Dim tmp_category As String
 
         '「キャプチャーON」に合わせて更新する仕様とする。
         If System.IO.File.Exists(req_fname) = False Then
@@ -208,18 +201,15 @@ Public Class frmMain
         Dim i_category As Integer
         Dim ii As Integer, jj As Integer
 
-        Dim dt As Date
-
         ' Raising is turned off while one frame is searched so further writes to the watched file
         ' do not start another pass, and it is turned back on at the end.
         FileSystemWatcher1.EnableRaisingEvents = False
 
         Dim ROI_X_start As Integer, ROI_Y_start As Integer
-        Dim min_X As Integer, min_Y As Integer
         Dim recog_hit_count As Integer
         Dim min_distance As Integer
         Dim top_x As Integer, top_y As Integer
-        Dim category_num As Integer, category_best_num As Integer
+        Dim category_num As Integer
         Dim dist_num As Integer
 
         ' A frame that cannot be opened or read is skipped, and the next change is awaited.
@@ -369,7 +359,6 @@ Public Class frmMain
         Dim category As String = ""
         Dim cog_count As Integer
         Dim cog_vector(1024) As String
-        Dim imin As Integer
         Dim imax As Integer
         Dim inum As Integer
         Dim cog_item(16) As String
@@ -446,8 +435,6 @@ Public Class frmMain
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
 
-        Dim a_vector(256) As Integer
-        Dim i As Integer
         Dim uniq_fname As String = ""
 
         btnSave.BackColor = active_button_color
@@ -461,8 +448,7 @@ Public Class frmMain
 
     Private Sub btnLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoad.Click
 
-        Dim a_vector(256) As Integer
-        Dim i As Integer, fname As String
+        Dim fname As String
 
         btnLoad.BackColor = active_button_color
 
@@ -533,13 +519,11 @@ Public Class frmMain
         Dim category As String = ""
         Dim cog_count As Integer
         Dim cog_vector(1024) As String
-        Dim imin As Integer
         Dim imax As Integer
         Dim inum As Integer
         Dim cog_item(16) As String
         Dim i_category As Integer
 
-        Dim left_max As Integer, top_max As Integer
         Dim left_step As Integer, top_step As Integer
         Dim icnt_X As Integer
 

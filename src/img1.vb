@@ -10,10 +10,8 @@ Public Class img1
         Dim r As Double
         Dim blue_pen As System.Drawing.Pen
         Dim red_res_pen As System.Drawing.Pen
-        Dim line_buf(1024) As String
         'declares
         Dim cr_width, cr_height As Integer
-        Dim tmp(16) As String
         blue_pen = New System.Drawing.Pen(System.Drawing.Brushes.DeepSkyBlue)
         red_res_pen = New System.Drawing.Pen(Brushes.Red)
         ' Copies the displayed image so pixels can be read while the ROI outline is drawn over the
