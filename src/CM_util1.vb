@@ -48,7 +48,6 @@ Public Class CM_util1
     Public Shared Sub SaveKnowledge(ByRef filename As String)
         Dim i, regi, cat, aif As Int32
         Dim component(256) As Int32
-        Dim s, sh, sw As String
         Dim id As Int32
         Dim nsr As Int32
 
@@ -59,11 +58,9 @@ Public Class CM_util1
         nsr = nsr Or &H10
         CM_IO.write_NSR(nsr)
         CM_IO.write_ResetChain(0)
-        sh = "ROI Height,"
-        Print(1, sh)
+        Print(1, "ROI Height,")
         PrintLine(1, values.ROI_height)
-        sw = "ROI Width,"
-        Print(1, sw)
+        Print(1, "ROI Width,")
         PrintLine(1, values.ROI_width)
         ' Reads one neuron per pass: NCR, 256 components, AIF, NID, then CAT. A category of 0 ends
         ' the loop, and that neuron is not saved.
@@ -78,25 +75,19 @@ Public Class CM_util1
             If cat <> 0 Then
                 ' Each block is 261 "label,value" lines: context, 256 components, aif, id, cat and
                 ' the note. RestoreKnowledge reads them in this order.
-                s = "context,"
-                Print(1, s)
+                Print(1, "context,")
                 PrintLine(1, regi)
                 For i = 0 To 255
-                    s = "component,"
-                    Print(1, s)
+                    Print(1, "component,")
                     PrintLine(1, component(i))
                 Next i
-                s = "aif,"
-                Print(1, s)
+                Print(1, "aif,")
                 PrintLine(1, aif)
-                s = "id,"
-                Print(1, s)
+                Print(1, "id,")
                 PrintLine(1, id)
-                s = "cat,"
-                Print(1, s)
+                Print(1, "cat,")
                 PrintLine(1, cat)
-                s = "カテゴリー情報,"
-                Print(1, s)
+                Print(1, "カテゴリー情報,")
                 PrintLine(1, values.cat_comment(cat And &H7FFF))
             End If
         Loop Until cat = 0

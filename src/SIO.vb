@@ -26,7 +26,6 @@ Public Class SIO
         ' A wrong echo shows a message but the call still returns normally.
         If d(0) <> r(0) Then
             MsgBox("通信エラーです。ロボットがコマンドに正しく応答しません")
-        Else
         End If
 
     End Sub

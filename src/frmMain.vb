@@ -262,8 +262,7 @@ Public Class frmMain
             'チェック対象カテゴリー
             '   基本は指定カテゴリーのみ認識する。
             '   ただし、他が大きい値を取っていればそれを採用する。
-            Dim tmp_cmbCatList As String = cmbCatList.Text
-            cog_item = tmp_cmbCatList.Split(",")
+            cog_item = cmbCatList.Text.Split(",")
             ' The chosen category is the number before the first comma of the combo text.
             category_num = Val(cog_item(0))
 
