@@ -148,7 +148,7 @@ Public Class CM_IO
 
     End Sub
 
-    Public Shared Sub write_MIN(ByVal data As Integer)
+    Public Shared Sub write_MINIF(ByVal data As Integer)
         SIO.write_command("a")
         SIO.write_char(2)
         SIO.write_char(values.CM_MINIF)

@@ -3,21 +3,21 @@ Public Class CM_util1
     ''' Fills result_set from index 0 with "distance,category" strings and sets result_num to their
     ''' count. The caller must size result_set for every match returned.
     ''' </summary>
-    Public Shared Sub RecognizeVector(ByVal vector() As Int32, ByVal vector_num As Int32, ByRef log_str As String, ByRef result_set() As String, ByRef result_num As Int32, ByRef identified As Int32, ByRef uncurtain As Int32)
+    Public Shared Sub RecognizeVector(ByVal vector() As Int32, ByVal vector_num As Int32, ByRef log_str As String, ByRef result_set() As String, ByRef result_num As Int32, ByRef identified As Int32, ByRef uncertain As Int32)
         Dim cat As Int32
         Dim dist As Int32
 
         CM_IO.write_components(vector, vector_num)
-        CM_IO.read_reco_status(uncurtain, identified)
+        CM_IO.read_reco_status(uncertain, identified)
         log_str = ""
         log_str = log_str & "------<< Start >>-----" & vbCrLf
-        log_str = log_str & "Uncurtain = " & Format(uncurtain, "") & vbCrLf
+        log_str = log_str & "Uncurtain = " & Format(uncertain, "") & vbCrLf
         log_str = log_str & "Identified = " & Format(identified, "") & vbCrLf
         ' reading RESULTS
         ' 認識できているか？
         result_num = 0
         ' With neither flag set, nothing is read and result_num stays 0.
-        If uncurtain = 0 And identified = 0 Then
+        If uncertain = 0 And identified = 0 Then
             log_str = log_str & "認識できませんでした。" & vbCrLf
         Else
             log_str = log_str & "-----<< Result >>-----" & vbCrLf

@@ -71,18 +71,18 @@ Public Class frmMain
     End Sub
 
     Private Sub btnRecognize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRecognize.Click
-        Dim category As String = ""
+        Dim log_str As String = ""
         Dim cog_count As Integer
         Dim cog_vector(1024) As String
-        Dim imax As Integer
-        Dim inum As Integer
+        Dim identified As Integer
+        Dim uncertain As Integer
         Dim cog_item(16) As String
         Dim i_category As Integer
 
         btnRecognize.BackColor = active_button_color
 
-        RecognizeVector(vector, vector_num, category, cog_vector, cog_count, imax, inum)
-        TextBox1.Text = category
+        RecognizeVector(vector, vector_num, log_str, cog_vector, cog_count, identified, uncertain)
+        TextBox1.Text = log_str
         If cog_count > 0 Then
             cog_item = cog_vector(0).Split(",")
             ' Field 1 of the first result line is the category used to look up its comment.
@@ -191,12 +191,12 @@ Public Class frmMain
         Dim fs As FileStream
         Dim img As Image
         Dim ROI_total As Integer
-        Dim category As String = ""
+        Dim log_str As String = ""
         Dim cog_count As Integer
         Dim cog_vector(1024) As String
         Dim imin As Integer
-        Dim imax As Integer
-        Dim inum As Integer
+        Dim identified As Integer
+        Dim uncertain As Integer
         Dim cog_item(16) As String
         Dim i_category As Integer
         Dim ii As Integer, jj As Integer
@@ -276,8 +276,8 @@ Public Class frmMain
 
                     btnRecognize.BackColor = active_button_color
 
-                    RecognizeVector(vector, vector_num, category, cog_vector, cog_count, imax, inum)
-                    TextBox1.Text = category
+                    RecognizeVector(vector, vector_num, log_str, cog_vector, cog_count, identified, uncertain)
+                    TextBox1.Text = log_str
 
                     If cog_count > 0 Then
                         cog_item = cog_vector(0).Split(",")
@@ -355,11 +355,11 @@ Public Class frmMain
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim ROI_total As Integer
-        Dim category As String = ""
+        Dim log_str As String = ""
         Dim cog_count As Integer
         Dim cog_vector(1024) As String
-        Dim imax As Integer
-        Dim inum As Integer
+        Dim identified As Integer
+        Dim uncertain As Integer
         Dim cog_item(16) As String
         Dim i_category As Integer
 
@@ -385,8 +385,8 @@ Public Class frmMain
 
         If chkRecog.Checked = True Then
             btnRecognize.BackColor = active_button_color
-            RecognizeVector(vector, vector_num, category, cog_vector, cog_count, imax, inum)
-            TextBox1.Text = category
+            RecognizeVector(vector, vector_num, log_str, cog_vector, cog_count, identified, uncertain)
+            TextBox1.Text = log_str
             If cog_count > 0 Then
                 cog_item = cog_vector(0).Split(",")
                 i_category = Val(cog_item(1))
@@ -515,11 +515,11 @@ Public Class frmMain
     Private Sub btnScan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnScan.Click
 
         Dim ROI_total As Integer
-        Dim category As String = ""
+        Dim log_str As String = ""
         Dim cog_count As Integer
         Dim cog_vector(1024) As String
-        Dim imax As Integer
-        Dim inum As Integer
+        Dim identified As Integer
+        Dim uncertain As Integer
         Dim cog_item(16) As String
         Dim i_category As Integer
 
@@ -562,8 +562,8 @@ Public Class frmMain
                 My.Application.DoEvents()
                 If chkRecog.Checked = True Then
                     btnRecognize.BackColor = active_button_color
-                    RecognizeVector(vector, vector_num, category, cog_vector, cog_count, imax, inum)
-                    TextBox1.Text = category
+                    RecognizeVector(vector, vector_num, log_str, cog_vector, cog_count, identified, uncertain)
+                    TextBox1.Text = log_str
                     If cog_count > 0 Then
                         cog_item = cog_vector(0).Split(",")
                         i_category = Val(cog_item(1))
