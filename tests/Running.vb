@@ -62,6 +62,9 @@ Public Class Running
             Thread.Sleep(100)
             dialog = Shown()
         Loop
+        ' Mono's file dialog draws the thumbnails of the pictures in its folder on a thread that calls
+        ' back into the form's thread; closing the dialog before that ends deadlocks, so wait for it.
+        Thread.Sleep(1000)
         dialog.Invoke(Sub()
                           Dim controls As New List(Of Control)
                           Dim i As Integer
